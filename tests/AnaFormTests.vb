@@ -50,6 +50,14 @@ Public Class AnaFormTests
         End Using
     End Sub
 
+    ''' <summary>Opens the window and scans klasor with "...".</summary>
+    Private Shared Function Tara(klasor As String) As AnaForm
+        Dim f As New AnaForm
+        f.Show()
+        Tikla(f, f.Button1, klasor)
+        Return f
+    End Function
+
     Private Shared Function Adlar(yollar As IEnumerable(Of String)) As String()
         Return yollar.Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x, StringComparer.Ordinal).ToArray()
     End Function
@@ -68,9 +76,7 @@ Public Class AnaFormTests
 
     <Fact>
     Public Sub Tarama_AltKlasorlerdekiFotolariListeler()
-        Using f As New AnaForm
-            f.Show()
-            Tikla(f, f.Button1, Klasor())
+        Using f = Tara(Klasor())
             Assert.Equal({"a.jpg", "a.jpg", "c.BMP"}, Adlar(f.LbxFotoList.Items.Cast(Of String)))
             Assert.True(f.BtnBaslat.Enabled)
             Assert.Equal("GRUPLA (3)", f.BtnBaslat.Text)
@@ -84,9 +90,7 @@ Public Class AnaFormTests
     <Fact>
     Public Sub Secim_FotoyuGosterirYerTutucuyuGostermez()
         Dim d = Klasor()
-        Using f As New AnaForm
-            f.Show()
-            Tikla(f, f.Button1, d)
+        Using f = Tara(d)
             f.LbxFotoList.SelectedItem = Path.Combine(d, "a.jpg")
             Assert.Equal(Path.Combine(d, "a.jpg"), f.Resim.ImageLocation)
 
@@ -99,9 +103,7 @@ Public Class AnaFormTests
     <Fact>
     Public Sub Ipucu_SeciliFotonunBilgileriniGosterir()
         Dim d = Klasor()
-        Using f As New AnaForm
-            f.Show()
-            Tikla(f, f.Button1, d)
+        Using f = Tara(d)
             Dim fareyiGezdir = Sub() GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Resim, {New MouseEventArgs(MouseButtons.None, 0, 1, 1, 0)})
             Dim bilgi = "Orjinal çekim tarihi:" & New Date(2013, 1, 5).ToString & vbCrLf &
                 "Makine firma adı    :Apple" & vbCrLf & "Makine model adı    :iPhone 5S" & vbCrLf & "Foto ebad b/h       :3/2" & vbCrLf
@@ -119,9 +121,7 @@ Public Class AnaFormTests
     <Fact>
     Public Sub Grupla_FotolariCekimGunuKlasorlerineKopyalar()
         Dim d = Klasor()
-        Using f As New AnaForm
-            f.Show()
-            Tikla(f, f.Button1, d)
+        Using f = Tara(d)
             Tikla(f, f.BtnBaslat)
             Assert.Equal({"Liste boş..."}, Adlar(f.LbxFotoList.Items.Cast(Of String)))
             Assert.Equal("FotoGRUP", f.Text)
@@ -135,11 +135,9 @@ Public Class AnaFormTests
     <Fact>
     Public Sub Grupla_MakinaAdiylaKopyalayipKaynaklariSiler()
         Dim d = Klasor()
-        Using f As New AnaForm
-            f.Show()
+        Using f = Tara(d)
             f.ChxBxMakinaadi.Checked = True
             f.ChBxKaynakSil.Checked = True
-            Tikla(f, f.Button1, d)
             Tikla(f, f.BtnBaslat)
         End Using
         Assert.Equal({"20130105_EOS 600D", "20130105_iPhone 5S", "20150307_"}, Adlar(Directory.GetDirectories(d)))
