@@ -135,7 +135,9 @@ Public Class AnaForm
 
     Private Sub Resim_MouseMove(sender As Object, e As MouseEventArgs) Handles Resim.MouseMove
         Dim bilgi As String = ""
-        ' With nothing selected the lookup throws, and the tooltip is left unchanged.
+        ' With nothing selected the lookup throws, and with the placeholder selected there is no
+        ' photo: either way the tooltip is left unchanged.
+        If LbxFotoList.SelectedItem = "Liste boş..." Then Exit Sub
         Try
             Bilgiver.ToolTipTitle = My.Computer.FileSystem.GetFileInfo(LbxFotoList.SelectedItem).Name
         Catch ex As Exception
@@ -147,6 +149,7 @@ Public Class AnaForm
         bilgi = bilgi & "Makine firma adı    :" & fotoveogelen.EquipmentMaker & vbCrLf
         bilgi = bilgi & "Makine model adı    :" & fotoveogelen.EquipmentModel & vbCrLf
         bilgi = bilgi & "Foto ebad b/h       :" & fotoveogelen.Width.ToString & "/" & fotoveogelen.Height.ToString & vbCrLf
+        fotoveogelen.Dispose()
         Bilgiver.SetToolTip(Resim, bilgi)
 
     End Sub

@@ -115,6 +115,11 @@ Public Class AnaFormTests
             f.LbxFotoList.SelectedIndex = -1
             fareyiGezdir()
             Assert.Equal(bilgi, f.Bilgiver.GetToolTip(f.Resim))
+
+            Tikla(f, f.Button1, Directory.CreateDirectory(Path.Combine(d, "bos")).FullName)
+            f.LbxFotoList.SelectedIndex = 0
+            fareyiGezdir()
+            Assert.Equal(bilgi, f.Bilgiver.GetToolTip(f.Resim))
         End Using
     End Sub
 
