@@ -100,10 +100,10 @@ Public Class AnaForm
                     'Kopyalanan Dosyanin Dizinini al ve içe boş kalmışsa sil 
                     yenikklasorDIR = FileIO.FileSystem.GetFileInfo(sfd).DirectoryName
                     Dim yenidizin() As String
-                    ' The folder is removed only when no files remain in it or in any folder below
-                    ' it.
+                    ' The folder, with the empty folders below it, is removed only when no files remain
+                    ' in it or in any folder below it.
                     yenidizin = Directory.GetFiles(yenikklasorDIR, "*.*", SearchOption.AllDirectories)
-                    If yenidizin.Length = 0 Then RmDir(yenikklasorDIR)
+                    If yenidizin.Length = 0 Then Directory.Delete(yenikklasorDIR, True)
                 End If
 
 
