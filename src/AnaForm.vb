@@ -12,8 +12,8 @@ Public Class AnaForm
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim ALTKLASOR As String
+        If FotoSecimKlasoru.ShowDialog() <> DialogResult.OK Then Exit Sub
         If LbxFotoList.Items.Count > 0 Then LbxFotoList.Items.Clear()
-        FotoSecimKlasoru.ShowDialog()
         If FotoSecimKlasoru.SelectedPath = "" Then Exit Sub
         SECILENKLASOR = FotoSecimKlasoru.SelectedPath
         For Each ALTKLASOR In FileIO.FileSystem.GetFiles(FotoSecimKlasoru.SelectedPath, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
