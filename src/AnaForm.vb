@@ -37,9 +37,9 @@ Public Class AnaForm
 
     Private Sub BtnBaslat_Click(sender As Object, e As EventArgs) Handles BtnBaslat.Click
         Me.Enabled = False
-        Dim GunSıra As Integer = 0
+        Dim DosyaSira As Integer = 0
         Dim GunYaz, AyYaz, YYYYAAGG, KopyalanacakDosya, Yol, Uzanti, DosyaAdi, MakinaAdı As String
-        Dim KopyalanacakDosyaTam, OrjinalDosya, AySayisi, Yil, TopDosyaSay As Integer
+        Dim KopyalanacakDosyaTam, GunSayisi, AySayisi, Yil, TopDosyaSay As Integer
         Dim DirParca() As String
 
         TopDosyaSay = LbxFotoList.Items.Count
@@ -54,16 +54,16 @@ Public Class AnaForm
         For Each sfd As String In DirParca
             If sfd.ToLower.EndsWith(".jpg") Or sfd.ToLower.EndsWith(".bmp") Then
                 Dim foto As New FOTOBILGI(sfd)
-                OrjinalDosya = foto.DateTimeOriginal.Day : AySayisi = foto.DateTimeOriginal.Month : Yil = foto.DateTimeOriginal.Year
+                GunSayisi = foto.DateTimeOriginal.Day : AySayisi = foto.DateTimeOriginal.Month : Yil = foto.DateTimeOriginal.Year
                 MakinaAdı = foto.EquipmentModel.ToString
                 DosyaAdi = Strings.Left(FileIO.FileSystem.GetName(sfd), Len(FileIO.FileSystem.GetName(sfd)) - 4)
                 ' A year of 1 is taken to mean the photo has no capture date, so the file's last
                 ' write time gives the day, month and year instead.
-                If Yil = 1 Then OrjinalDosya = FileIO.FileSystem.GetFileInfo(sfd).LastWriteTime.Day : AySayisi = FileIO.FileSystem.GetFileInfo(sfd).LastWriteTime.Month : Yil = FileIO.FileSystem.GetFileInfo(sfd).LastWriteTime.Year
+                If Yil = 1 Then GunSayisi = FileIO.FileSystem.GetFileInfo(sfd).LastWriteTime.Day : AySayisi = FileIO.FileSystem.GetFileInfo(sfd).LastWriteTime.Month : Yil = FileIO.FileSystem.GetFileInfo(sfd).LastWriteTime.Year
 
 
                 If AySayisi < 10 Then AyYaz = "0" & Trim(AySayisi.ToString) Else AyYaz = Trim(AySayisi.ToString)
-                If OrjinalDosya < 10 Then GunYaz = "0" & Trim(OrjinalDosya.ToString) Else GunYaz = Trim(OrjinalDosya.ToString)
+                If GunSayisi < 10 Then GunYaz = "0" & Trim(GunSayisi.ToString) Else GunYaz = Trim(GunSayisi.ToString)
                 ' Month and day are padded to two digits, so year 2013, month 1, day 5 gives
                 ' "20130105".
                 YYYYAAGG = Yil.ToString & AyYaz & GunYaz
@@ -107,9 +107,9 @@ Public Class AnaForm
                 End If
 
 
-                GunSıra = GunSıra + 1
+                DosyaSira = DosyaSira + 1
 
-                Me.Text = "FotoGRUP" & " " & GunSıra.ToString & "/" & TopDosyaSay
+                Me.Text = "FotoGRUP" & " " & DosyaSira.ToString & "/" & TopDosyaSay
             End If
 
 
