@@ -11,15 +11,15 @@ Public Class AnaForm
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim ALTKLASOR As String
+        Dim DOSYA As String
         If FotoSecimKlasoru.ShowDialog() <> DialogResult.OK Then Exit Sub
         If LbxFotoList.Items.Count > 0 Then LbxFotoList.Items.Clear()
         If FotoSecimKlasoru.SelectedPath = "" Then Exit Sub
         SECILENKLASOR = FotoSecimKlasoru.SelectedPath
-        For Each ALTKLASOR In FileIO.FileSystem.GetFiles(FotoSecimKlasoru.SelectedPath, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-            Select Case ALTKLASOR.ToLower.EndsWith(".jpg") Or ALTKLASOR.ToLower.EndsWith(".bmp")
+        For Each DOSYA In FileIO.FileSystem.GetFiles(FotoSecimKlasoru.SelectedPath, FileIO.SearchOption.SearchAllSubDirectories, "*.*")
+            Select Case DOSYA.ToLower.EndsWith(".jpg") Or DOSYA.ToLower.EndsWith(".bmp")
                 Case True
-                    LbxFotoList.Items.Add(ALTKLASOR)
+                    LbxFotoList.Items.Add(DOSYA)
                     BtnBaslat.Enabled = True
 
                 Case False
