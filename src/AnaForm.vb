@@ -144,12 +144,12 @@ Public Class AnaForm
             Exit Sub
         End Try
 
-        Dim fotoveogelen As New FOTOBILGI(My.Computer.FileSystem.GetFileInfo(LbxFotoList.SelectedItem).FullName)
-        bilgi = "Orjinal çekim tarihi:" & fotoveogelen.DateTimeOriginal.Date.ToString & vbCrLf
-        bilgi = bilgi & "Makine firma adı    :" & fotoveogelen.EquipmentMaker & vbCrLf
-        bilgi = bilgi & "Makine model adı    :" & fotoveogelen.EquipmentModel & vbCrLf
-        bilgi = bilgi & "Foto ebad b/h       :" & fotoveogelen.Width.ToString & "/" & fotoveogelen.Height.ToString & vbCrLf
-        fotoveogelen.Dispose()
+        Dim foto As New FOTOBILGI(My.Computer.FileSystem.GetFileInfo(LbxFotoList.SelectedItem).FullName)
+        bilgi = "Orjinal çekim tarihi:" & foto.DateTimeOriginal.Date.ToString & vbCrLf
+        bilgi = bilgi & "Makine firma adı    :" & foto.EquipmentMaker & vbCrLf
+        bilgi = bilgi & "Makine model adı    :" & foto.EquipmentModel & vbCrLf
+        bilgi = bilgi & "Foto ebad b/h       :" & foto.Width.ToString & "/" & foto.Height.ToString & vbCrLf
+        foto.Dispose()
         Bilgiver.SetToolTip(Resim, bilgi)
 
     End Sub
