@@ -55,7 +55,7 @@ Public Class AnaForm
             If sfd.ToLower.EndsWith(".jpg") Or sfd.ToLower.EndsWith(".bmp") Then
                 Dim foto As New FOTOBILGI(sfd)
                 GunSayisi = foto.DateTimeOriginal.Day : AySayisi = foto.DateTimeOriginal.Month : Yil = foto.DateTimeOriginal.Year
-                MakinaAdı = foto.EquipmentModel.ToString
+                MakinaAdı = foto.EquipmentModel
                 DosyaAdi = Strings.Left(FileIO.FileSystem.GetName(sfd), Len(FileIO.FileSystem.GetName(sfd)) - 4)
                 ' A year of 1 is taken to mean the photo has no capture date, so the file's last
                 ' write time gives the day, month and year instead.
